@@ -1,0 +1,81 @@
+Imports System.Diagnostics
+
+''' <summary>
+''' Starting the program, and uninstalling it while it runs.
+''' </summary>
+Public Class StartTests
+
+    ''' <summary>
+    ''' A new folder holding a copy of the built program
+    ''' </summary>
+    Private Function CopyProgram() As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
+        Directory.CreateDirectory(strFolder)
+        For Each strFile As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "System.*.dll")
+            File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)))
+        Next
+        File.Copy(GetType(modMain).Assembly.Location, Path.Combine(strFolder, "ixtaZo.exe"))
+        Return strFolder
+    End Function
+
+    Private Function Run(ByVal strFolder As String, ByVal strFileName As String, ByVal strArguments As String) As Process
+        Dim objStartInfo As New ProcessStartInfo(strFileName, strArguments)
+        objStartInfo.WorkingDirectory = strFolder
+        objStartInfo.UseShellExecute = False
+        Return Process.Start(objStartInfo)
+    End Function
+
+    <Fact>
+    Public Sub Start_WritesTheDefaultConfigurationAndTheTrayMenuWaitsForSignIn()
+        Dim strFolder As String = CopyProgram()
+        Dim strConfigFile As String = Path.Combine(strFolder, "configuration.ini")
+        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe /tray")
+        Try
+            Assert.True(WaitFor(Function() File.Exists(strConfigFile), 20000))
+            Threading.Thread.Sleep(500)
+        Finally
+            objProcess.Kill()
+        End Try
+        Dim objIni As New Ini(strConfigFile)
+        Assert.Equal(60, objIni.GetValue("General", "Interval", 0))
+        Assert.True(objIni.GetValue("Signin", "AutoLogin", False))
+        Assert.Equal("SQL", objIni.GetValue("Database", "Type", String.Empty))
+        Assert.Equal(String.Empty, objIni.GetValue("Signin", "Username", "none"))
+
+        Configure()
+        Dim objNotifyIcon As clsNotifyIcon = Nothing
+        OnUi(Sub()
+                 objNotifyIcon = New clsNotifyIcon
+                 objNotifyIcon.DisableContextMenu()
+             End Sub)
+        Dim objTray As NotifyIcon = Field(GetType(clsNotifyIcon), objNotifyIcon, "objNotifyIcon")
+        Assert.Equal(clsAppConfig.ApplicationName & " - Not signed in", objTray.Text)
+        Assert.Equal({"Sign in", "Sign out", "My open requests"}, {objTray.ContextMenu.MenuItems(0).Text, objTray.ContextMenu.MenuItems(1).Text, objTray.ContextMenu.MenuItems(2).Text})
+        Assert.Equal({True, False, False}, {objTray.ContextMenu.MenuItems(0).Enabled, objTray.ContextMenu.MenuItems(1).Enabled, objTray.ContextMenu.MenuItems(2).Enabled})
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithAutoLoginSignsInWithTheStoredPair()
+        Configure()
+
+        Assert.True(blnSignedInAtStart)
+        Assert.Equal(clsAppConfig.ApplicationName & " - Signed in", strTrayTextAtStart)
+    End Sub
+
+    <Fact>
+    Public Sub Uninstall_EndsTheRunningCopy()
+        Dim strFolder As String = CopyProgram()
+        ' Mono names a process after its executable: bundled into one, the program runs as ixtaZo
+        Run(strFolder, "mkbundle", "--simple -o ixtaZo ixtaZo.exe -L . --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config").WaitForExit()
+        Dim objProcess As Process = Run(strFolder, Path.Combine(strFolder, "ixtaZo"), "/tray")
+        Try
+            Assert.True(WaitFor(Function() Process.GetProcessesByName("ixtaZo").Length > 0, 20000))
+
+            Run(strFolder, "mono", "/usr/lib/mono/4.5/installutil.exe /u ixtaZo.exe").WaitForExit()
+
+            Assert.True(objProcess.WaitForExit(10000))
+        Finally
+            If Not objProcess.HasExited Then objProcess.Kill()
+        End Try
+    End Sub
+End Class
