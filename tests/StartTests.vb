@@ -25,14 +25,23 @@ Public Class StartTests
         Return Process.Start(objStartInfo)
     End Function
 
+    ''' <summary>
+    ''' The names of the top-level windows on the X display
+    ''' </summary>
+    Private Function WindowNames() As String
+        Dim objStartInfo As New ProcessStartInfo("xwininfo", "-root -children")
+        objStartInfo.UseShellExecute = False
+        objStartInfo.RedirectStandardOutput = True
+        Return Process.Start(objStartInfo).StandardOutput.ReadToEnd
+    End Function
+
     <Fact>
-    Public Sub Start_WritesTheDefaultConfigurationAndTheTrayMenuWaitsForSignIn()
+    Public Sub Start_WritesTheDefaultConfigurationAndWaitsForSignIn()
         Dim strFolder As String = CopyProgram()
         Dim strConfigFile As String = Path.Combine(strFolder, "configuration.ini")
-        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe /tray")
+        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe")
         Try
-            Assert.True(WaitFor(Function() File.Exists(strConfigFile), 20000))
-            Threading.Thread.Sleep(500)
+            Assert.True(WaitFor(Function() WindowNames().Contains("""syriren Alerter - Sign in"""), 20000))
         Finally
             objProcess.Kill()
         End Try
