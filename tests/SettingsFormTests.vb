@@ -18,13 +18,8 @@ Public Class SettingsFormTests
         Dim objForm As frmSettings = OpenSettings()
         OnUi(Sub() objForm.TabControl1.SelectedTab = objForm.tabPageDatabase)
         OnUiLater(Sub() objForm.btnAccessPathBrowse.PerformClick())
-        Dim objDialog As Form = Nothing
-        Assert.True(WaitFor(Function()
-                                For Each objOpen As Form In Application.OpenForms
-                                    If objOpen.Visible AndAlso objOpen.Text = "Browse For Folder" Then objDialog = objOpen : Return True
-                                Next
-                                Return False
-                            End Function))
+        Dim objDialog As Form = OpenForm(Function(objOpen) objOpen.Text = "Browse For Folder")
+        Assert.NotNull(objDialog)
 
         OnUi(Sub()
                  For Each objControl As Control In objDialog.Controls

@@ -118,10 +118,17 @@ Friend Module TestProgram
     ''' The open form of the given type, once it is shown
     ''' </summary>
     Public Function OpenForm(Of T As Form)() As T
-        Dim objForm As T = Nothing
+        Return OpenForm(Function(objOpen) TypeOf objOpen Is T)
+    End Function
+
+    ''' <summary>
+    ''' The first shown form that matches, once there is one; Nothing when none comes
+    ''' </summary>
+    Public Function OpenForm(ByVal objMatch As Func(Of Form, Boolean)) As Form
+        Dim objForm As Form = Nothing
         WaitFor(Function()
                     For Each objOpen As Form In Application.OpenForms
-                        If TypeOf objOpen Is T AndAlso objOpen.Visible Then objForm = objOpen : Return True
+                        If objOpen.Visible AndAlso objMatch(objOpen) Then objForm = objOpen : Return True
                     Next
                     Return False
                 End Function)
@@ -132,13 +139,8 @@ Friend Module TestProgram
     ''' Wait for the message box that the program shows, close it and return its text
     ''' </summary>
     Public Function CloseMessageBox() As String
-        Dim objBox As Form = Nothing
-        Assert.True(WaitFor(Function()
-                                For Each objOpen As Form In Application.OpenForms
-                                    If objOpen.GetType.Name = "MessageBoxForm" AndAlso objOpen.Visible Then objBox = objOpen : Return True
-                                Next
-                                Return False
-                            End Function), "no message box was shown")
+        Dim objBox As Form = OpenForm(Function(objOpen) objOpen.GetType.Name = "MessageBoxForm")
+        Assert.True(Not objBox Is Nothing, "no message box was shown")
         Dim strText As String = Field(objBox.GetType, objBox, "msgbox_text")
         objBox.Invoke(New Action(AddressOf objBox.Close))
         Return strText
