@@ -13,8 +13,8 @@ Public Class TrayMenuTests
         OnUi(Sub() modMain.SignIn(clsAppConfig.Username, clsAppConfig.Password))
         Dim objItems As Menu.MenuItemCollection = TrayIcon().ContextMenu.MenuItems
 
-        Click(1)
-        Assert.True(WaitFor(Function() Not clsAppConfig.IsSignIn))
+        OnUi(Sub() objItems(1).PerformClick())
+        Assert.False(clsAppConfig.IsSignIn)
         Assert.Equal(clsAppConfig.ApplicationName & " - Not signed in", TrayIcon().Text)
         Assert.Equal({True, False, False}, {objItems(0).Enabled, objItems(1).Enabled, objItems(2).Enabled})
 
