@@ -40,7 +40,7 @@ Imports System
 
     'Overrides the base method to insert some code before applying uniinstallation
     Protected Overrides Sub OnBeforeUninstall(ByVal savedState As System.Collections.IDictionary)
-        MyBase.OnBeforeInstall(savedState)
+        MyBase.OnBeforeUninstall(savedState)
 
         'This part tries to close all application's processes before proceeding!
         Try

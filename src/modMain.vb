@@ -68,10 +68,12 @@ Friend Module modMain
 
             'check if the auto login is enabled then start the core otherwise show login form.
             If (clsAppConfig.AutoLogin And clsAppConfig.Username <> String.Empty) Then
-                ' The result is not checked. A failed auto login leaves the app running signed
-                ' out, with no login form shown.
+                ' A failed auto login (the stored pair refused) falls back to the login form, as a
+                ' start without auto login does.
                 If (SignIn(clsAppConfig.Username, clsAppConfig.Password)) Then
 
+                ElseIf (args.Length = 0) Then
+                    Dim objLogin As New frmLogin() : objLogin.Show()
                 End If
             Else
                 ' The login form only appears when there are no command-line arguments. Otherwise
@@ -110,6 +112,7 @@ Friend Module modMain
             ' Infinite on both times stops further callbacks, but a callback that is already
             ' running can still finish.
             objTimer.Change(Timeout.Infinite, Timeout.Infinite)
+            objTimer.Dispose()
             objTimer = Nothing
         End If
     End Sub
@@ -208,8 +211,10 @@ Friend Module modMain
             clsAppConfig.IsSignIn = False
             objNotifyIcon.DisableContextMenu()
             StopTimer()
+            Return True
         Catch ex As Exception
             clsGeneral.Log(ex.ToString)
+            Return False
         End Try
     End Function
 

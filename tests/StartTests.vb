@@ -69,6 +69,20 @@ Public Class StartTests
 
         Assert.True(blnSignedInAtStart)
         Assert.Equal(clsAppConfig.ApplicationName & " - Signed in", strTrayTextAtStart)
+
+        ' A stored pair that the database refuses, as after a password change, leaves the sign-in form open
+        Dim strFolder As String = CopyProgram()
+        Dim objIni As New Ini(Path.Combine(strFolder, "configuration.ini"))
+        objIni.SetValue("Signin", "Username", clsGeneral.Encrypt(OperatorId))
+        objIni.SetValue("Signin", "Password", clsGeneral.Encrypt("changed"))
+        objIni.SetValue("Database", "Type", "Access")
+        objIni.SetValue("Database", "Database", clsGeneral.Encrypt(Configure()))
+        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe")
+        Try
+            Assert.True(WaitFor(Function() WindowNames().Contains("""syriren Alerter - Sign in"""), 20000))
+        Finally
+            objProcess.Kill()
+        End Try
     End Sub
 
     <Fact>
@@ -86,5 +100,14 @@ Public Class StartTests
         Finally
             If Not objProcess.HasExited Then objProcess.Kill()
         End Try
+
+        ' Before it uninstalls, the installer tells its uninstall subscribers, not its install ones; called as Mono's
+        ' installutil calls it
+        Dim objInstaller As New AppInstaller
+        Dim strRaised As String = String.Empty
+        AddHandler objInstaller.BeforeInstall, Sub(sender, e) strRaised &= "BeforeInstall "
+        AddHandler objInstaller.BeforeUninstall, Sub(sender, e) strRaised &= "BeforeUninstall "
+        GetType(AppInstaller).GetMethod("OnBeforeUninstall", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(objInstaller, New Object() {New Collections.Hashtable})
+        Assert.Equal("BeforeUninstall ", strRaised)
     End Sub
 End Class
