@@ -3,13 +3,13 @@ Public Class frmSettings
 
 #Region " Private Declarations "
     ''' <summary>
-    ''' Fallback login used when loading SQL auth settings that have none.
+    ''' Fallback login used when loading SQL auth settings that have none, from the program's .config file.
     ''' </summary>
-    Private Const DEFAULT_SQL_USER As String = "shduser"
+    Private ReadOnly DEFAULT_SQL_USER As String = System.Configuration.ConfigurationManager.AppSettings("DefaultSQLUser")
     ''' <summary>
-    ''' Fallback password used when loading SQL auth settings that have none.
+    ''' Fallback password used when loading SQL auth settings that have none, from the program's .config file.
     ''' </summary>
-    Private Const DEFAULT_SQL_PASSWORD As String = "shduser"
+    Private ReadOnly DEFAULT_SQL_PASSWORD As String = System.Configuration.ConfigurationManager.AppSettings("DefaultSQLPassword")
 #End Region
 
     Public Sub New()
@@ -144,7 +144,8 @@ Public Class frmSettings
     ''' </summary>
     Private Function ValidateSettings() As Boolean
         ' Check polling interval
-        If Not IsNumeric(txtPollingInterval.Text.Trim) Then
+        ' A whole number, as SaveSettings converts it with Convert.ToInt32
+        If Not Integer.TryParse(txtPollingInterval.Text.Trim, Nothing) Then
             clsGeneral.ShowMessage("Please specify correct polling interval. It must be numeric.", MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly)
             Return False
         End If
