@@ -443,8 +443,8 @@ Public Class clsAppConfig
     Public Shared Function GetWebAddress() As String
         Dim strBuilder As StringBuilder = New StringBuilder
         strBuilder.Append(strWebAddress & strWebAddressAppendString)
-        strBuilder.Replace("[#USERNAME#]", strUsername)
-        strBuilder.Replace("[#PASSWORD#]", strPassword)
+        strBuilder.Replace("[#USERNAME#]", Uri.EscapeDataString(strUsername))
+        strBuilder.Replace("[#PASSWORD#]", Uri.EscapeDataString(strPassword))
 
         Return strBuilder.ToString
     End Function

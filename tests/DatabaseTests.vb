@@ -82,5 +82,8 @@ Public Class DatabaseTests
         ClickOn(objContent)
         Assert.False(objWindow.Visible)
         Assert.Equal(0L, Execute(strFolder, "SELECT COUNT(*) FROM [call] WHERE [call_newident] = 'Y'"))
+        ' The page that the click opens gets the operator's pair as query values, encoded
+        clsAppConfig.Password = "p&ss=1 #x"
+        Assert.Equal("http://localhost/syriren/alerter/validatepassword.asp?logonid=jsmith&password=p%26ss%3D1%20%23x", clsAppConfig.GetWebAddress)
     End Sub
 End Class
