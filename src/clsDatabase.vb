@@ -137,18 +137,21 @@ Public Class clsDatabase
 
         ' Open connection
         objOledbConnection = New OleDbConnection(strConnectionString)
-        objOledbConnection.Open()
+        Dim oleCmd As OleDbCommand = Nothing
+        Try
+            objOledbConnection.Open()
 
-        ' Ceate command
-        Dim oleCmd As OleDbCommand = New OleDbCommand(strSQL, objOledbConnection)
-        oleCmd.CommandType = CommandType.Text
+            ' Ceate command
+            oleCmd = New OleDbCommand(strSQL, objOledbConnection)
+            oleCmd.CommandType = CommandType.Text
 
-        ' Execute command
-        Dim totalRecords As Integer = Convert.ToInt32(oleCmd.ExecuteScalar)
-        oleCmd.Dispose()
-
-        ' Close connection
-        objOledbConnection.Close()
-        objOledbConnection.Dispose()
+            ' Execute command
+            Dim totalRecords As Integer = Convert.ToInt32(oleCmd.ExecuteScalar)
+        Finally
+            ' Close command and connection, also when the test fails
+            If Not oleCmd Is Nothing Then oleCmd.Dispose()
+            objOledbConnection.Close()
+            objOledbConnection.Dispose()
+        End Try
     End Sub
 End Class

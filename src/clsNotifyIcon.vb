@@ -51,8 +51,12 @@ Public Class clsNotifyIcon
         ' Change text
         objNotifyIcon.Text = clsAppConfig.ApplicationName & " - Signed in"
 
-        ' Change icon
-        objNotifyIcon.Icon = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strNofifyIconImageRegular))
+        ' Change icon; close the resource stream once read and free the replaced icon
+        Dim objOldIcon As Icon = objNotifyIcon.Icon
+        Using objIconStream As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strNofifyIconImageRegular)
+            objNotifyIcon.Icon = New Icon(objIconStream)
+        End Using
+        objOldIcon.Dispose()
 
         ' Enable certain context menu commands
         CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(0).Enabled = False
@@ -68,8 +72,12 @@ Public Class clsNotifyIcon
         ' Change text
         objNotifyIcon.Text = clsAppConfig.ApplicationName & " - Not signed in"
 
-        ' Change icon
-        objNotifyIcon.Icon = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strNofifyIconImageGray))
+        ' Change icon; close the resource stream once read and free the replaced icon
+        Dim objOldIcon As Icon = objNotifyIcon.Icon
+        Using objIconStream As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strNofifyIconImageGray)
+            objNotifyIcon.Icon = New Icon(objIconStream)
+        End Using
+        objOldIcon.Dispose()
 
         ' Disable certain context menu commands
         CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(0).Enabled = True
