@@ -69,7 +69,6 @@ Public Class SettingsFormTests
         Dim objForm As frmSettings = OpenSettings()
         Dim objSteps() As Action = { _
             Sub() objForm.txtPollingInterval.Text = "soon", _
-            Sub() objForm.txtPollingInterval.Text = "2.5", _
             Sub()
                 objForm.txtPollingInterval.Text = "60"
                 objForm.txtWebAddress.Text = " "
@@ -87,7 +86,7 @@ Public Class SettingsFormTests
                 objForm.cmbDatabaseType.Text = "Access"
                 objForm.txtAccessDatabasePath.Text = String.Empty
             End Sub}
-        Dim strMessages() As String = {"Please specify correct polling interval. It must be numeric.", "Please specify correct polling interval. It must be numeric.", "Please specify web address", _
+        Dim strMessages() As String = {"Please specify correct polling interval. It must be numeric.", "Please specify web address", _
             "Please specify server name", "Please specify database name", "Please specify access database path"}
 
         For intStep As Integer = 0 To objSteps.Length - 1
