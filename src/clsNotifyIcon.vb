@@ -51,12 +51,8 @@ Public Class clsNotifyIcon
         ' Change text
         objNotifyIcon.Text = clsAppConfig.ApplicationName & " - Signed in"
 
-        ' Change icon; close the resource stream once read and free the replaced icon
-        Dim objOldIcon As Icon = objNotifyIcon.Icon
-        Using objIconStream As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strNofifyIconImageRegular)
-            objNotifyIcon.Icon = New Icon(objIconStream)
-        End Using
-        objOldIcon.Dispose()
+        ' Change icon
+        ChangeIcon(strNofifyIconImageRegular)
 
         ' Enable certain context menu commands
         CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(0).Enabled = False
@@ -72,17 +68,25 @@ Public Class clsNotifyIcon
         ' Change text
         objNotifyIcon.Text = clsAppConfig.ApplicationName & " - Not signed in"
 
-        ' Change icon; close the resource stream once read and free the replaced icon
-        Dim objOldIcon As Icon = objNotifyIcon.Icon
-        Using objIconStream As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strNofifyIconImageGray)
-            objNotifyIcon.Icon = New Icon(objIconStream)
-        End Using
-        objOldIcon.Dispose()
+        ' Change icon
+        ChangeIcon(strNofifyIconImageGray)
 
         ' Disable certain context menu commands
         CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(0).Enabled = True
         CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(1).Enabled = False
         CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(2).Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' Show the embedded icon of this name; its resource stream is closed once read and the icon it replaces freed
+    ''' </summary>
+    ''' <param name="strIconResourceName">Manifest resource name of the icon</param>
+    Private Sub ChangeIcon(ByVal strIconResourceName As String)
+        Dim objOldIcon As Icon = objNotifyIcon.Icon
+        Using objIconStream As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(strIconResourceName)
+            objNotifyIcon.Icon = New Icon(objIconStream)
+        End Using
+        objOldIcon.Dispose()
     End Sub
 
     ''' <summary>

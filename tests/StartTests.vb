@@ -35,16 +35,23 @@ Public Class StartTests
         Return Process.Start(objStartInfo).StandardOutput.ReadToEnd
     End Function
 
+    ''' <summary>
+    ''' Whether the copy in the folder, started without arguments, opens the sign-in window; the copy is ended after
+    ''' </summary>
+    Private Function StartShowsSignIn(ByVal strFolder As String) As Boolean
+        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe")
+        Try
+            Return WaitFor(Function() WindowNames().Contains("""syriren Alerter - Sign in"""), 20000)
+        Finally
+            objProcess.Kill()
+        End Try
+    End Function
+
     <Fact>
     Public Sub Start_WritesTheDefaultConfigurationAndWaitsForSignIn()
         Dim strFolder As String = CopyProgram()
         Dim strConfigFile As String = Path.Combine(strFolder, "configuration.ini")
-        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe")
-        Try
-            Assert.True(WaitFor(Function() WindowNames().Contains("""syriren Alerter - Sign in"""), 20000))
-        Finally
-            objProcess.Kill()
-        End Try
+        Assert.True(StartShowsSignIn(strFolder))
         Dim objIni As New Ini(strConfigFile)
         Assert.Equal(60, objIni.GetValue("General", "Interval", 0))
         Assert.True(objIni.GetValue("Signin", "AutoLogin", False))
@@ -77,12 +84,7 @@ Public Class StartTests
         objIni.SetValue("Signin", "Password", clsGeneral.Encrypt("changed"))
         objIni.SetValue("Database", "Type", "Access")
         objIni.SetValue("Database", "Database", clsGeneral.Encrypt(Configure()))
-        Dim objProcess As Process = Run(strFolder, "mono", "ixtaZo.exe")
-        Try
-            Assert.True(WaitFor(Function() WindowNames().Contains("""syriren Alerter - Sign in"""), 20000))
-        Finally
-            objProcess.Kill()
-        End Try
+        Assert.True(StartShowsSignIn(strFolder))
     End Sub
 
     <Fact>
