@@ -91,12 +91,12 @@ Public Class StartTests
     Public Sub Uninstall_EndsTheRunningCopy()
         Dim strFolder As String = CopyProgram()
         ' Mono names a process after its executable: bundled into one, the program runs as ixtaZo
-        Run(strFolder, "mkbundle", "--simple -o ixtaZo ixtaZo.exe -L . --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config").WaitForExit()
+        Run(strFolder, "mkbundle", "--simple -o ixtaZo ixtaZo.exe -L . --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config").WaitForExit(120000)
         Dim objProcess As Process = Run(strFolder, Path.Combine(strFolder, "ixtaZo"), "/tray")
         Try
             Assert.True(WaitFor(Function() Process.GetProcessesByName("ixtaZo").Length > 0, 20000))
 
-            Run(strFolder, "mono", "/usr/lib/mono/4.5/installutil.exe /u ixtaZo.exe").WaitForExit()
+            Run(strFolder, "mono", "/usr/lib/mono/4.5/installutil.exe /u ixtaZo.exe").WaitForExit(60000)
 
             Assert.True(objProcess.WaitForExit(10000))
         Finally
