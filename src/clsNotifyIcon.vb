@@ -55,9 +55,9 @@ Public Class clsNotifyIcon
         ChangeIcon(strNofifyIconImageRegular)
 
         ' Enable certain context menu commands
-        CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(0).Enabled = False
-        CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(1).Enabled = True
-        CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(2).Enabled = True
+        objNotifyIcon.ContextMenu.MenuItems(0).Enabled = False
+        objNotifyIcon.ContextMenu.MenuItems(1).Enabled = True
+        objNotifyIcon.ContextMenu.MenuItems(2).Enabled = True
     End Sub
 
     ''' <summary>
@@ -72,9 +72,9 @@ Public Class clsNotifyIcon
         ChangeIcon(strNofifyIconImageGray)
 
         ' Disable certain context menu commands
-        CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(0).Enabled = True
-        CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(1).Enabled = False
-        CType(objNotifyIcon.ContextMenu, System.Windows.Forms.Menu).MenuItems(2).Enabled = False
+        objNotifyIcon.ContextMenu.MenuItems(0).Enabled = True
+        objNotifyIcon.ContextMenu.MenuItems(1).Enabled = False
+        objNotifyIcon.ContextMenu.MenuItems(2).Enabled = False
     End Sub
 
     ''' <summary>
@@ -105,7 +105,7 @@ Public Class clsNotifyIcon
                 New System.EventHandler(AddressOf OnNotifyIconContextMenuClick))
 
             ' Add menu item
-            CType(contextMenu, System.Windows.Forms.Menu).MenuItems.Add(menuItem)
+            contextMenu.MenuItems.Add(menuItem)
         Next
         Return contextMenu
     End Function
