@@ -106,7 +106,7 @@ Public Class frmSettings
             Dim databaseType As clsEnums.DatabaseTypes
             ' Enum.Parse needs the combo text to be an exact DatabaseTypes name, which holds
             ' because PopulateCombos adds the enum names.
-            databaseType = CType(System.Enum.Parse(GetType(clsEnums.DatabaseTypes), cmbDatabaseType.Text.Trim), Integer)
+            databaseType = System.Enum.Parse(GetType(clsEnums.DatabaseTypes), cmbDatabaseType.Text.Trim)
             clsAppConfig.DatabaseType = databaseType
 
             If databaseType = clsEnums.DatabaseTypes.SQL Then
@@ -243,7 +243,7 @@ Public Class frmSettings
 
             ' Valid settings specified here, try & test them
             Dim databaseType As clsEnums.DatabaseTypes
-            databaseType = CType(System.Enum.Parse(GetType(clsEnums.DatabaseTypes), cmbDatabaseType.Text.Trim), Integer)
+            databaseType = System.Enum.Parse(GetType(clsEnums.DatabaseTypes), cmbDatabaseType.Text.Trim)
 
             Dim conn As clsDatabase
             Dim connectionString As String = String.Empty
