@@ -146,7 +146,7 @@ Public Class clsDatabase
             oleCmd.CommandType = CommandType.Text
 
             ' Execute command
-            Dim totalRecords As Integer = Convert.ToInt32(oleCmd.ExecuteScalar)
+            oleCmd.ExecuteScalar()
         Finally
             ' Close command and connection, also when the test fails
             If Not oleCmd Is Nothing Then oleCmd.Dispose()
