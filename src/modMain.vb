@@ -70,9 +70,7 @@ Friend Module modMain
             If (clsAppConfig.AutoLogin And clsAppConfig.Username <> String.Empty) Then
                 ' A failed auto login (the stored pair refused) falls back to the login form, as a
                 ' start without auto login does.
-                If (SignIn(clsAppConfig.Username, clsAppConfig.Password)) Then
-
-                ElseIf (args.Length = 0) Then
+                If Not SignIn(clsAppConfig.Username, clsAppConfig.Password) AndAlso args.Length = 0 Then
                     Dim objLogin As New frmLogin() : objLogin.Show()
                 End If
             Else
